@@ -215,6 +215,14 @@ namespace Reparera
 		}
 
 		/// <summary>
+		/// Replaces o with the DAO database engine, whose CompactDatabase repairs the database.
+		/// </summary>
+		private void SetDBE(ref object o)
+		{
+			o = Interaction.CreateObject("DAO.DBEngine.36");
+		}
+
+		/// <summary>
 		/// Returns false when there is no .ldb file or it could be deleted, and true when deletion
 		/// throws. An existing lock file is deleted as a side effect.
 		/// </summary>
