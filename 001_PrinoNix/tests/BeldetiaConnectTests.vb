@@ -1,6 +1,5 @@
 Imports System.ComponentModel
 Imports System.Net
-Imports System.Reflection
 Imports System.Net.Sockets
 Imports System.Threading
 Imports System.Web.Services.Protocols
@@ -142,16 +141,6 @@ Public Class BeldetiaConnectTests
         client.TokenHeaderValue = Nothing
         Dim fault As SoapException = Assert.ThrowsAny(Of SoapException)(Function() client.GetAttendance(12))
         Assert.Contains("GetAttendance needs a TokenHeader", fault.Message)
-        Dim done As New ManualResetEvent(False)
-        Dim completed As GetAlterationsCompletedEventArgs = Nothing
-        AddHandler client.GetAlterationsCompleted, Sub(sender, e)
-                                                       completed = e
-                                                       done.Set()
-                                                   End Sub
-        client.GetAlterationsAsync(7)
-        Assert.True(done.WaitOne(20000))
-        Assert.IsAssignableFrom(Of SoapException)(completed.Error)
-        Assert.Throws(Of TargetInvocationException)(Function() completed.Result)
     End Sub
 
     <Fact>

@@ -28,10 +28,14 @@ Module BeldetiaService
                 body = New XElement(Soap + "Fault", New XElement("faultcode", "soap:Client"), New XElement("faultstring", ex.Message))
             End Try
             Dim reply As New XDocument(New XElement(Soap + "Envelope", New XAttribute(XNamespace.Xmlns + "soap", Soap), New XElement(Soap + "Body", body)))
-            context.Response.StatusCode = status
-            context.Response.ContentType = "text/xml; charset=utf-8"
-            reply.Save(context.Response.OutputStream)
-            context.Response.Close()
+            Try
+                context.Response.StatusCode = status
+                context.Response.ContentType = "text/xml; charset=utf-8"
+                reply.Save(context.Response.OutputStream)
+                context.Response.Close()
+            Catch ex As Exception
+                ' The caller went away, as a cancelled call does: there is no one to answer.
+            End Try
         Loop
     End Sub
 
