@@ -39,10 +39,10 @@ Module Utils
         iKey = LBound(baKey)
         '
         For iData = LBound(baData) To UBound(baData) - 1 Step 2
-            ' Encoding is (byte Xor key) + 1 and decoding is (byte - 1) Xor key, because
+            ' Encoding is (byte Xor key) + 1 and decoding is (byte - 1) Xor key, modulo 256, because
             ' CShort(True) is -1. Example: data 0x41 with key 0x10 encodes to 0x52, and 0x52
             ' decodes back to 0x41.
-            baBuffer(iData) = ((baData(iData) + CShort(Not bPlus)) Xor baKey(iKey)) - CShort(bPlus)
+            baBuffer(iData) = (((baData(iData) + CShort(Not bPlus)) Xor baKey(iKey)) - CShort(bPlus)) And &HFF
             ' Steps by 2 so only the low byte of each UTF-16 key character is used, matching the
             ' data loop, which changes only the low byte of each data character.
             iKey = iKey + 2
@@ -149,7 +149,7 @@ errorHandler:
             ChkHolidays = "Alla hjärtans dag"
         ElseIf IsDate(myYear & "-02-29") AndAlso parDate = CDate(myYear & "-02-29") Then 'Turistdagen / Skottdagen
             ChkHolidays = "Skottdagen"
-        ElseIf parDate = myYear & "-03-25" Then
+        ElseIf parDate = myYear & "-03-25" And (parDate < Paskdag(iYear).AddDays(-2) Or parDate > Paskdag(iYear).AddDays(1)) Then
             ChkHolidays = "Våffeldagen"
         Else
             '
@@ -187,7 +187,7 @@ errorHandler:
                 ChkHolidays = "Kristi himmelfärdsdag"
                 parOb = 7
                 parRedDay = True
-            ElseIf myDayNo = (myPaskDayNo + 48) Then
+            ElseIf myDayNo = (myPaskDayNo + 48) And parDate <> myYear & "-06-06" Then
                 ChkHolidays = "Pingstafton"
                 parOb = IIf(Weekday(parDate, FirstDayOfWeek.Monday) = 7, 7, 6)
             ElseIf myDayNo = (myPaskDayNo + 49) Then
@@ -251,7 +251,7 @@ errorHandler:
                         ChkHolidays = "Rulltårtans dag"
                     ElseIf parDate = myYear & "-08-23" Then
                         ChkHolidays = "Köttbullens dag"
-                    ElseIf Month(parDate) = 9 And Weekday(parDate, FirstDayOfWeek.Monday) = 1 And parDate.Day > 20 Then
+                    ElseIf Month(parDate) = 9 And Weekday(parDate, FirstDayOfWeek.Monday) = 1 And parDate.Day > 20 And parDate.Day < 28 Then
                         ' The first Monday after the 20th of September.
                         ChkHolidays = "Hummerpremiär"
                     ElseIf Month(parDate) = 10 And Weekday(parDate, FirstDayOfWeek.Monday) = 1 And parDate.Day > 7 And parDate.Day < 15 Then
@@ -268,7 +268,7 @@ errorHandler:
                         ChkHolidays = "Mickelsmäss"
                     ElseIf parDate = myYear & "-10-04" Then
                         ChkHolidays = "Kanelbullens dag"
-                    ElseIf parDate = myYear & "-10-31" Then
+                    ElseIf parDate = myYear & "-10-31" And Weekday(parDate, FirstDayOfWeek.Monday) <> 6 Then
                         ChkHolidays = "Halloween"
                     Else
                         'Alla helgons dag!
@@ -320,9 +320,9 @@ errorHandler:
                                     myMonday = myDate
                                 End If
                                 '
-                                If parDate = myMonday Then
-                                    ' When the 24th is itself a Sunday, this branch comes first,
-                                    ' so that day is named "4:e i advent".
+                                If parDate = myMonday And parDate <> myDate Then
+                                    ' When the 24th is itself a Sunday, that day is named
+                                    ' "Julafton" below.
                                     ChkHolidays = "4:e i advent"
                                 ElseIf myDayNo = (DayNo(myMonday) - 7) Then
                                     ChkHolidays = "3:e i advent"
@@ -438,12 +438,13 @@ errorHandler:
                     End If
                 End If
             Else
-                ' The 23rd and 24th are flagged only when they are workdays and the next day has
-                ' parOb 6 or 7. This pushes the payment back one day at a time.
+                ' The 23rd and 24th are flagged only when they are workdays and each day after them
+                ' up to the 25th has parOb 6 or 7. This pushes the payment back one day at a time.
                 Dim i As Integer
                 Dim myWeekday As Boolean
                 '
                 ChkHolidays(parDate.AddDays(1), myWeekday, i)
+                If i > 5 And parDate.Day = 23 Then ChkHolidays(parDate.AddDays(2), myWeekday, i)
                 '
                 If parOb < 6 And i > 5 Then
                     If Len(ChkSpecialDays) = 0 Then
@@ -471,6 +472,7 @@ errorHandler:
                 Dim myWeekday As Boolean
                 '
                 ChkHolidays(parDate.AddDays(1), myWeekday, i)
+                If i > 5 And parDate.Day = 20 Then ChkHolidays(parDate.AddDays(2), myWeekday, i)
                 '
                 If parOb < 6 And i > 5 Then
                     If Len(ChkSpecialDays) = 0 Then
@@ -498,6 +500,7 @@ errorHandler:
                 Dim myWeekday As Boolean
                 '
                 ChkHolidays(parDate.AddDays(1), myWeekday, i)
+                If i > 5 And parDate.Day = 18 Then ChkHolidays(parDate.AddDays(2), myWeekday, i)
                 '
                 If parOb < 6 And i > 5 Then
                     If Len(ChkSpecialDays) = 0 Then
@@ -614,11 +617,12 @@ errorHandler:
     '
     Public Function WeekNo(InputDate As Date) As Integer
         Dim y As Integer
-        ' Under ISO 8601, a Monday on the 29th-31st of December starts week 1 of the next year.
-        ' DatePart returns 53 for it, so that case is corrected here.
+        ' Under ISO 8601, a Monday to Wednesday on the 29th-31st of December whose Thursday falls
+        ' in January starts week 1 of the next year. DatePart returns 53 for it, so that case is
+        ' corrected here.
         y = DatePart("ww", InputDate, FirstDayOfWeek.Monday, FirstWeekOfYear.FirstFourDays)
         '
-        If y = 53 And InputDate.Day > 28 And Weekday(InputDate, FirstDayOfWeek.Sunday) = 2 Then y = 1
+        If y = 53 And InputDate.Day > 28 And Weekday(InputDate, FirstDayOfWeek.Monday) <= InputDate.Day - 28 Then y = 1
         '
         WeekNo = y
     End Function

@@ -12,6 +12,7 @@ Public Class UtilsTests
         Assert.Equal("Hemligt lösen 42", Utils.Krypt(encoded, "nyckel"))
         Assert.Equal("", Utils.Krypt("", "nyckel"))
         Assert.Equal("", Utils.Krypt("text", ""))
+        Assert.Equal("Åsa", Utils.Krypt(Utils.Krypt("Åsa", ":"), ":"))
     End Sub
 
     <Theory>
@@ -24,6 +25,10 @@ Public Class UtilsTests
     <InlineData("2024-12-22", "4:e i advent", False, 7)>
     <InlineData("2024-12-24", "Julafton", True, 6)>
     <InlineData("2024-03-12", "", False, 2)>
+    <InlineData("2026-10-31", "Alla helgons dag", True, 7)>
+    <InlineData("2016-03-25", "Långfredag", True, 7)>
+    <InlineData("2071-06-06", "Sveriges Nationaldag", True, 7)>
+    <InlineData("2023-12-24", "Julafton", True, 7)>
     Public Sub ChkHolidaysNamesTheDayWithItsRedDayAndOb(day As String, name As String, redDay As Boolean, ob As Integer)
         Dim isRed As Boolean = Not redDay
         Dim dayOb As Integer = -1
@@ -41,6 +46,7 @@ Public Class UtilsTests
     <InlineData("2024-04-22", "Pension")>
     <InlineData("2025-11-21", "Pension")>
     <InlineData("2024-02-20", "Barnbidrag")>
+    <InlineData("2020-05-20", "Barnbidrag")>
     Public Sub ChkSpecialDaysMovesPaymentsBeforeWeekends(day As String, expected As String)
         Dim redDay As Boolean
         Assert.Equal(expected, Utils.ChkSpecialDays(Date.Parse(day), redDay))
@@ -52,6 +58,7 @@ Public Class UtilsTests
         Assert.Equal(#4/23/2000#, Utils.Paskdag(2000))
         Assert.Equal(24, Utils.WeekNo(#6/10/2024#))
         Assert.Equal(1, Utils.WeekNo(#12/30/2024#))
+        Assert.Equal(1, Utils.WeekNo(#12/31/2024#))
         Assert.Equal(53, Utils.WeekNo(#12/28/2020#))
         Assert.Equal(#6/10/2024 8:15:00 AM#, Utils.GetMonday(#6/16/2024 8:15:00 AM#))
         Assert.Equal(#6/10/2024#, Utils.GetMonday(#6/10/2024#))
