@@ -5,7 +5,6 @@ using System.ComponentModel;
 using System.Diagnostics;
 using System.Drawing;
 using System.IO;
-using System.Reflection;
 using System.Runtime.CompilerServices;
 using System.Windows.Forms;
 
@@ -35,10 +34,10 @@ namespace Reparera
 		private IContainer components;
 		public string initialpath;
 
-		public frmRepair() : base()
+		public frmRepair()
 		{
 			Load += frmRepair_Load;
-			initialpath = Environment.GetFolderPath(System.Environment.SpecialFolder.Personal) + @"\Bman";
+			initialpath = Environment.GetFolderPath(Environment.SpecialFolder.Personal) + @"\Bman";
 			//This call is required by the Windows Form Designer.
 			InitializeComponent();
 		}
@@ -74,7 +73,6 @@ namespace Reparera
 			// button state follow the last chosen file.
 			f.ShowDialog();
 			LblMdb.Text = f.FileName;
-			f = null;
 			if (LblMdb.Text.ToLower().EndsWith(".mdb"))
 			{
 				ButRepair.Enabled = true;
@@ -97,7 +95,7 @@ namespace Reparera
 			{
 				if (File.Exists(IniFile))
 				{
-					Array AllLines = System.IO.File.ReadAllLines(IniFile);
+					string[] AllLines = File.ReadAllLines(IniFile);
 					foreach (string Line in AllLines)
 					{
 						if (Line.IndexOf("Prefid") > -1)
@@ -109,11 +107,8 @@ namespace Reparera
 				}
 			}
 
-			catch (Exception ex)
+			catch (Exception)
 			{
-				ProjectData.SetProjectError(ex);
-				Exception e = ex;
-				ProjectData.ClearProjectError();
 			}
 
 			return MdbName;
@@ -145,7 +140,7 @@ namespace Reparera
 				}
 				// Re-running on the same day overwrites that day's backup, because the dated name
 				// only changes once a day.
-				string dbfileback = Path.GetDirectoryName(dbfile) + @"\" + Path.GetFileNameWithoutExtension(dbfile) + "_" + DateAndTime.Today.ToString("yyyyMMdd") + ".mdb";
+				string dbfileback = Path.GetDirectoryName(dbfile) + @"\" + Path.GetFileNameWithoutExtension(dbfile) + "_" + DateTime.Today.ToString("yyyyMMdd") + ".mdb";
 				if (File.Exists(dbfileback))
 				{
 					File.Delete(dbfileback);
@@ -160,7 +155,7 @@ namespace Reparera
 				string dbPassword = "";
 				// The password depends only on the file name, compared in lower case. Any other
 				// .mdb gets the second password.
-				if (Path.GetFileName(dbfile).ToLower() == "bman.mdb" | Path.GetFileName(dbfile).ToLower() == "bmanacc.mdb")
+				if (Path.GetFileName(dbfile).ToLower() == "bman.mdb" || Path.GetFileName(dbfile).ToLower() == "bmanacc.mdb")
 				{
 					dbPassword = "MAIN_DB_PASSWORD_PLACEHOLDER";
 				}
@@ -170,26 +165,23 @@ namespace Reparera
 				}
 				LblMsg.Text = "Reparerar......";
 				this.Cursor = Cursors.WaitCursor;
-				object o = RuntimeHelpers.GetObjectValue(new object());
-				// SetDBE is expected to replace o with the engine object that exposes
+				object dbEngine = new object();
+				// SetDBE is expected to replace dbEngine with the engine object that exposes
 				// CompactDatabase.
-				SetDBE(ref o);
+				SetDBE(ref dbEngine);
+				// The arguments follow CompactDatabase(source, destination, locale, options,
+				// password). Only the two paths are marked for copy-back, so dbfile and
+				// reppath are re-read after the call.
+				object[] Args = { dbfile, reppath, Type.Missing, Type.Missing, ";pwd=" + dbPassword };
+				bool[] CopyBack = { true, true, false, false, false };
+				NewLateBinding.LateCall(dbEngine, null, "CompactDatabase", Args, null, null, CopyBack, true);
+				if (CopyBack[0])
 				{
-					var withBlock = o;
-					// The arguments follow CompactDatabase(source, destination, locale, options,
-					// password). Only the two paths are marked for copy-back, so dbfile and
-					// reppath are re-read after the call.
-					object[] Args = { dbfile, reppath, Type.Missing, Type.Missing, ";pwd=" + dbPassword };
-					bool[] CopyBack = { true, true, false, false, false };
-					NewLateBinding.LateCall(withBlock, null, "CompactDatabase", Args, null, null, CopyBack, true);
-					if (CopyBack[0])
-					{
-						dbfile = (string)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(Args[0]), typeof(string));
-					}
-					if (CopyBack[1])
-					{
-						reppath = (string)Conversions.ChangeType(RuntimeHelpers.GetObjectValue(Args[1]), typeof(string));
-					}
+					dbfile = Conversions.ToString(Args[0]);
+				}
+				if (CopyBack[1])
+				{
+					reppath = Conversions.ToString(Args[1]);
 				}
 
 				LblMsg.Text = "Sparar backup......";
@@ -206,20 +198,18 @@ namespace Reparera
 			{
 				// Every failure ends here; the cursor is reset and the message shown, and nothing
 				// is rethrown.
-				ProjectData.SetProjectError(ex);
-				Exception x = ex;
 				this.Cursor = Cursors.Default;
-				LblMsg.Text = "Fel uppstod, avbryter..." + x.Message;
-				ProjectData.ClearProjectError();
+				LblMsg.Text = "Fel uppstod, avbryter..." + ex.Message;
 			}
 		}
 
 		/// <summary>
-		/// Replaces o with the DAO database engine, whose CompactDatabase repairs the database.
+		/// Replaces dbEngine with the DAO database engine, whose CompactDatabase repairs the
+		/// database.
 		/// </summary>
-		private void SetDBE(ref object o)
+		private void SetDBE(ref object dbEngine)
 		{
-			o = Interaction.CreateObject("DAO.DBEngine.36");
+			dbEngine = Interaction.CreateObject("DAO.DBEngine.36");
 		}
 
 		/// <summary>
@@ -238,11 +228,8 @@ namespace Reparera
 				LockedMdb = false;
 			}
 
-			catch (Exception ex)
+			catch (Exception)
 			{
-				ProjectData.SetProjectError(ex);
-				Exception e = ex;
-				ProjectData.ClearProjectError();
 			}
 
 			return LockedMdb;
@@ -263,7 +250,7 @@ namespace Reparera
 			SuspendLayout();
 			//Label1
 			Label1.AutoSize = true;
-			Label1.Font = new Font("Microsoft Sans Serif", 10.0f, FontStyle.Regular, GraphicsUnit.Point, Conversions.ToByte(0));
+			Label1.Font = new Font("Microsoft Sans Serif", 10.0f, FontStyle.Regular, GraphicsUnit.Point, 0);
 			Label1.Location = new Point(38, 27);
 			Label1.Name = "Label1";
 			Label1.Size = new Size(189, 17);
@@ -272,13 +259,13 @@ namespace Reparera
 			//LblMdb
 			LblMdb.BackColor = SystemColors.Control;
 			LblMdb.BorderStyle = BorderStyle.FixedSingle;
-			LblMdb.Font = new Font("Microsoft Sans Serif", 10.0f, FontStyle.Regular, GraphicsUnit.Point, Conversions.ToByte(0));
+			LblMdb.Font = new Font("Microsoft Sans Serif", 10.0f, FontStyle.Regular, GraphicsUnit.Point, 0);
 			LblMdb.Location = new Point(41, 44);
 			LblMdb.Name = "LblMdb";
 			LblMdb.Size = new Size(500, 22);
 			LblMdb.TabIndex = 1;
 			//ButGetMdb
-			ButGetMdb.Font = new Font("Microsoft Sans Serif", 9.0f, FontStyle.Regular, GraphicsUnit.Point, Conversions.ToByte(0));
+			ButGetMdb.Font = new Font("Microsoft Sans Serif", 9.0f, FontStyle.Regular, GraphicsUnit.Point, 0);
 			ButGetMdb.Location = new Point(548, 40);
 			ButGetMdb.Name = "ButGetMdb";
 			ButGetMdb.Size = new Size(90, 32);
@@ -287,7 +274,7 @@ namespace Reparera
 			ButGetMdb.UseVisualStyleBackColor = true;
 			//ButRepair
 			ButRepair.Enabled = false;
-			ButRepair.Font = new Font("Microsoft Sans Serif", 9.0f, FontStyle.Regular, GraphicsUnit.Point, Conversions.ToByte(0));
+			ButRepair.Font = new Font("Microsoft Sans Serif", 9.0f, FontStyle.Regular, GraphicsUnit.Point, 0);
 			ButRepair.Location = new Point(236, 81);
 			ButRepair.Name = "ButRepair";
 			ButRepair.Size = new Size(90, 32);
@@ -296,7 +283,7 @@ namespace Reparera
 			ButRepair.UseVisualStyleBackColor = true;
 			//LblMsg
 			LblMsg.BackColor = SystemColors.Control;
-			LblMsg.Font = new Font("Microsoft Sans Serif", 9.0f, FontStyle.Regular, GraphicsUnit.Point, Conversions.ToByte(0));
+			LblMsg.Font = new Font("Microsoft Sans Serif", 9.0f, FontStyle.Regular, GraphicsUnit.Point, 0);
 			LblMsg.ForeColor = Color.Red;
 			LblMsg.Location = new Point(12, 129);
 			LblMsg.Name = "LblMsg";
