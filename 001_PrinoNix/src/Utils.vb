@@ -1,9 +1,7 @@
 Imports System.IO
-Imports System.Security.Permissions
 Imports System.Text
 
 Module Utils
-    Public Fu
     ''' <summary>
     ''' Encodes or decodes text with a repeating key. Empty text or an empty key returns "".
     ''' </summary>
@@ -84,7 +82,7 @@ errorHandler:
         Try
             ' This is an OLE Automation day number, where the fraction is the time of day. It
             ' returns 0 on failure.
-            DayNo = Convert.ToDateTime(pDate).ToOADate()
+            DayNo = pDate.ToOADate()
         Catch ex As Exception
             '
         End Try
@@ -113,7 +111,7 @@ errorHandler:
         Dim myPask As Date
         Dim myPaskDayNo As Double
         Dim myDayNo As Double
-        Dim myMonday As Date
+        Dim mySunday As Date
         Dim iYear As Integer
         Dim i As Integer
         '
@@ -312,23 +310,22 @@ errorHandler:
                                 'Hitta julafton först !
                                 myDate = CDate(myYear & "-12-24")
                                 If Not Weekday(myDate, FirstDayOfWeek.Monday) = 7 Then
-                                    ' Despite its name, myMonday is the Sunday on or before the
-                                    ' 24th of December. Example: with the 24th on a Wednesday (3),
-                                    ' it is the 21st.
-                                    myMonday = DayNoDate(DayNo(myDate) - Weekday(myDate, FirstDayOfWeek.Monday))
+                                    ' mySunday is the Sunday on or before the 24th of December.
+                                    ' Example: with the 24th on a Wednesday (3), it is the 21st.
+                                    mySunday = DayNoDate(DayNo(myDate) - Weekday(myDate, FirstDayOfWeek.Monday))
                                 Else
-                                    myMonday = myDate
+                                    mySunday = myDate
                                 End If
                                 '
-                                If parDate = myMonday And parDate <> myDate Then
+                                If parDate = mySunday And parDate <> myDate Then
                                     ' When the 24th is itself a Sunday, that day is named
                                     ' "Julafton" below.
                                     ChkHolidays = "4:e i advent"
-                                ElseIf myDayNo = (DayNo(myMonday) - 7) Then
+                                ElseIf myDayNo = (DayNo(mySunday) - 7) Then
                                     ChkHolidays = "3:e i advent"
-                                ElseIf myDayNo = (DayNo(myMonday) - 14) Then
+                                ElseIf myDayNo = (DayNo(mySunday) - 14) Then
                                     ChkHolidays = "2:a i advent"
-                                ElseIf myDayNo = (DayNo(myMonday) - 21) Then
+                                ElseIf myDayNo = (DayNo(mySunday) - 21) Then
                                     ChkHolidays = "1:a i advent"
                                 ElseIf parDate = myYear & "-12-09" Then
                                     ChkHolidays = "Pepparkakans dag"
@@ -440,13 +437,13 @@ errorHandler:
             Else
                 ' The 23rd and 24th are flagged only when they are workdays and each day after them
                 ' up to the 25th has parOb 6 or 7. This pushes the payment back one day at a time.
-                Dim i As Integer
-                Dim myWeekday As Boolean
+                Dim myOb As Integer
+                Dim myRedDay As Boolean
                 '
-                ChkHolidays(parDate.AddDays(1), myWeekday, i)
-                If i > 5 And parDate.Day = 23 Then ChkHolidays(parDate.AddDays(2), myWeekday, i)
+                ChkHolidays(parDate.AddDays(1), myRedDay, myOb)
+                If myOb > 5 And parDate.Day = 23 Then ChkHolidays(parDate.AddDays(2), myRedDay, myOb)
                 '
-                If parOb < 6 And i > 5 Then
+                If parOb < 6 And myOb > 5 Then
                     If Len(ChkSpecialDays) = 0 Then
                         ChkSpecialDays = "Lön"
                     Else
@@ -468,13 +465,13 @@ errorHandler:
                     End If
                 End If
             Else
-                Dim i As Integer
-                Dim myWeekday As Boolean
+                Dim myOb As Integer
+                Dim myRedDay As Boolean
                 '
-                ChkHolidays(parDate.AddDays(1), myWeekday, i)
-                If i > 5 And parDate.Day = 20 Then ChkHolidays(parDate.AddDays(2), myWeekday, i)
+                ChkHolidays(parDate.AddDays(1), myRedDay, myOb)
+                If myOb > 5 And parDate.Day = 20 Then ChkHolidays(parDate.AddDays(2), myRedDay, myOb)
                 '
-                If parOb < 6 And i > 5 Then
+                If parOb < 6 And myOb > 5 Then
                     If Len(ChkSpecialDays) = 0 Then
                         ChkSpecialDays = "Pension"
                     Else
@@ -496,13 +493,13 @@ errorHandler:
                     End If
                 End If
             Else
-                Dim i As Integer
-                Dim myWeekday As Boolean
+                Dim myOb As Integer
+                Dim myRedDay As Boolean
                 '
-                ChkHolidays(parDate.AddDays(1), myWeekday, i)
-                If i > 5 And parDate.Day = 18 Then ChkHolidays(parDate.AddDays(2), myWeekday, i)
+                ChkHolidays(parDate.AddDays(1), myRedDay, myOb)
+                If myOb > 5 And parDate.Day = 18 Then ChkHolidays(parDate.AddDays(2), myRedDay, myOb)
                 '
-                If parOb < 6 And i > 5 Then
+                If parOb < 6 And myOb > 5 Then
                     If Len(ChkSpecialDays) = 0 Then
                         ChkSpecialDays = "Barnbidrag"
                     Else
@@ -574,7 +571,7 @@ errorHandler:
             ' gives 1330.
             Date2Int = CInt((myHour * 100) + (Math.Round(myMinute / 60 * 100, 0)))
         Else
-            Date2Int = CInt((myHour * 100) + myMinute)
+            Date2Int = (myHour * 100) + myMinute
         End If
         '
         Exit Function
@@ -588,7 +585,7 @@ errorHandler:
     '
     Public Function GetNoOfDays(ByVal dteFrom As Date, ByVal dteTo As Date) As Integer
         ' Counts whole days only, with any partial day dropped.
-        GetNoOfDays = ToInteger(dteTo.Subtract(dteFrom).Days)
+        GetNoOfDays = dteTo.Subtract(dteFrom).Days
     End Function
     '
     Public Function GetHoursDec(ByVal dteFrom As Date, ByVal dteTo As Date) As Double
@@ -793,15 +790,15 @@ errorHandler:
     End Function
     '
     Public Function GetMonday(ByVal parDate As Date) As Date
-        Dim parWeekday As Integer
+        Dim myWeekday As Integer
 
-        parWeekday = Weekday(parDate, FirstDayOfWeek.Monday)
+        myWeekday = Weekday(parDate, FirstDayOfWeek.Monday)
 
-        If parWeekday = 1 Then Return parDate
+        If myWeekday = 1 Then Return parDate
 
         ' Weekday is 1 for Monday and 7 for Sunday, so Sunday steps back 6 days. The time of day
         ' is kept.
-        GetMonday = parDate.AddDays(-parWeekday + 1)
+        GetMonday = parDate.AddDays(-myWeekday + 1)
 
     End Function
     '
