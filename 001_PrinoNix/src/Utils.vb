@@ -147,7 +147,7 @@ errorHandler:
             ChkHolidays = "Alla hjärtans dag"
         ElseIf IsDate(myYear & "-02-29") AndAlso parDate = CDate(myYear & "-02-29") Then 'Turistdagen / Skottdagen
             ChkHolidays = "Skottdagen"
-        ElseIf parDate = myYear & "-03-25" And (parDate < Paskdag(iYear).AddDays(-2) Or parDate > Paskdag(iYear).AddDays(1)) Then
+        ElseIf parDate = myYear & "-03-25" AndAlso (parDate < Paskdag(iYear).AddDays(-2) Or parDate > Paskdag(iYear).AddDays(1)) Then
             ChkHolidays = "Våffeldagen"
         Else
             '
